@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.Net.Security
 Imports System.Security.Cryptography.X509Certificates
 
-Public Class frmMain
+Partial Public Class frmMain
     Private Sub txtURL_TextChanged(sender As Object, e As EventArgs) Handles txtURL.TextChanged
         BlocheazaButon()
     End Sub

@@ -6,6 +6,6 @@ Imports System.Windows.Forms
 ''' <summary>
 ''' Startup form; the application exits when this form closes.
 ''' </summary>
-Public Class frmMain
+Partial Public Class frmMain
 
 End Class

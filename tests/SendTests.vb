@@ -1,4 +1,5 @@
-''' <summary>Starts the cnp-from-ci stand-in on a free loopback port for the Send tests.</summary>
+''' <summary>Starts the cnp-from-ci stand-in on a free loopback port for the Send tests; it and
+''' FileUploader share the bearer token through CNP_FROM_CI_TOKEN.</summary>
 Public Class StandIn
     Implements IDisposable
 
@@ -11,6 +12,7 @@ Public Class StandIn
         Dim port = CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
         Url = "http://127.0.0.1:" & port & "/cnp-from-ci"
+        Environment.SetEnvironmentVariable("CNP_FROM_CI_TOKEN", "token-for-the-tests")
         service = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CnpFromCi.exe") & """ http://127.0.0.1:" & port & "/") With {.UseShellExecute = False})
         For attempt = 1 To 50
             Try

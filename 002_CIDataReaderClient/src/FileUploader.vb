@@ -52,36 +52,40 @@ Public Class FileUploader
         oKeys = New KeyValuePair(Of String, String)("image", Convert.ToBase64String(File.ReadAllBytes(sImageToVerify)))
         lstKeys.Add(oKeys)
 
-        'Instantiate HttpClient
+        'Instantiate HttpClient; it, the content and the response are disposed on return
         client = New HttpClient()
-        client.BaseAddress = New Uri(sServerURL)
+        Using client
+            client.BaseAddress = New Uri(sServerURL)
 
-        client.DefaultRequestHeaders.Accept.Add(New MediaTypeWithQualityHeaderValue("application/json"))
+            client.DefaultRequestHeaders.Accept.Add(New MediaTypeWithQualityHeaderValue("application/json"))
 
-        'Access token
-        Dim token As String = "a1s2d3f4_fake_Token_a1s2d3f4"
+            'Access token, from the CNP_FROM_CI_TOKEN environment variable so that no build carries it
+            Dim token As String = Environment.GetEnvironmentVariable("CNP_FROM_CI_TOKEN")
 
-        'Pass access token to Bearer parameter
-        client.DefaultRequestHeaders.Authorization = New AuthenticationHeaderValue("Bearer", token)
+            'Pass access token to Bearer parameter
+            client.DefaultRequestHeaders.Authorization = New AuthenticationHeaderValue("Bearer", token)
 
-        ' A list of pairs serializes as
-        ' [{"Key":"engine","Value":...},{"Key":"image","Value":...}], so the service must read
-        ' that shape.
-        Dim jsonString As String = JsonSerializer.Serialize(lstKeys)
-        Dim content As New StringContent(jsonString, Encoding.UTF8, "application/json")
+            ' A list of pairs serializes as
+            ' [{"Key":"engine","Value":...},{"Key":"image","Value":...}], so the service must read
+            ' that shape.
+            Dim jsonString As String = JsonSerializer.Serialize(lstKeys)
+            Using content As New StringContent(jsonString, Encoding.UTF8, "application/json")
 
-        'Make API call and grab response
-        Dim response As HttpResponseMessage = client.PostAsync(sServerURL, content).Result
+                'Make API call and grab response
+                Using response As HttpResponseMessage = client.PostAsync(sServerURL, content).Result
 
-        'Check for good response
-        If (Not response.IsSuccessStatusCode) Then
-            Return "Image " + sImageToVerify + " cannot be read. Reason: " + response.ReasonPhrase
-        End If
+                    'Check for good response
+                    If (Not response.IsSuccessStatusCode) Then
+                        Return "Image " + sImageToVerify + " cannot be read. Reason: " + response.ReasonPhrase
+                    End If
 
-        'Read response and return result
-        sApiResult = response.Content.ReadAsStringAsync().Result
+                    'Read response and return result
+                    sApiResult = response.Content.ReadAsStringAsync().Result
 
-        Return sApiResult
+                    Return sApiResult
+                End Using
+            End Using
+        End Using
 
     End Function
 

@@ -2,7 +2,8 @@
 ' had here). It answers POST /cnp-from-ci with the JSON list that FileUploader sends,
 ' [{"Key":"engine","Value":...},{"Key":"image","Value":<Base64>}], reads the image with Debian's
 ' tesseract (for both engines, since IronOCR can't be had here) and returns the engine, the text
-' read and the CNP: the first run of 13 digits in that text, or null.
+' read and the CNP: the first run of 13 digits in that text, or null. When CNP_FROM_CI_TOKEN is set,
+' a request without that bearer token gets 401.
 ' Usage: mono CnpFromCi.exe [prefix], default http://127.0.0.1:7773/
 Module Program
 
@@ -10,6 +11,7 @@ Module Program
         Dim listener As New HttpListener()
         listener.Prefixes.Add(If(args.Length > 0, args(0), "http://127.0.0.1:7773/"))
         listener.Start()
+        Dim token = Environment.GetEnvironmentVariable("CNP_FROM_CI_TOKEN")
         Console.WriteLine("cnp-from-ci stand-in listening on " & listener.Prefixes.First())
         Do
             Dim context = listener.GetContext()
@@ -18,6 +20,8 @@ Module Program
             Try
                 If context.Request.HttpMethod <> "POST" OrElse context.Request.Url.AbsolutePath.TrimEnd("/"c) <> "/cnp-from-ci" Then
                     status = 404
+                ElseIf token IsNot Nothing AndAlso context.Request.Headers("Authorization") <> "Bearer " & token Then
+                    status = 401
                 Else
                     body = Answer(New StreamReader(context.Request.InputStream).ReadToEnd())
                 End If

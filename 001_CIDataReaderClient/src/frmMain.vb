@@ -1,7 +1,14 @@
 Imports System.Net
 Imports System.Net.Security
 Imports System.Security.Cryptography.X509Certificates
+Imports System.Net.Http
+Imports System.Net.Http.Headers
+Imports System.Text.Json
+Imports System.Windows.Forms
 
+''' <summary>
+''' Startup form; the application exits when this form closes.
+''' </summary>
 Partial Public Class frmMain
     Private Sub txtURL_TextChanged(sender As Object, e As EventArgs) Handles txtURL.TextChanged
         BlocheazaButon()

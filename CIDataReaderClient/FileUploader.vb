@@ -28,34 +28,28 @@ Public Class FileUploader
     ''' </summary>
     Public Function SendFileAsJson(filePath As String, url As String, whatEngine As String) As String
         Dim sApiResult As String
-        Dim sImageToVerify As String
-        Dim sServerURL As String
         Dim oKeys As KeyValuePair(Of String, String)
         Dim lstKeys As List(Of KeyValuePair(Of String, String))
-        Dim sEngine As String
         Dim client As HttpClient
 
         lstKeys = New List(Of KeyValuePair(Of String, String))
-        sEngine = whatEngine
-        sImageToVerify = filePath
-        sServerURL = url
 
         'Build the key values pair to submith into the API
         'NOTE: Key name must match with ASPNET API controller
         'form-data key values must match the exact name and case of API parameters
 
-        oKeys = New KeyValuePair(Of String, String)("engine", sEngine)
+        oKeys = New KeyValuePair(Of String, String)("engine", whatEngine)
         lstKeys.Add(oKeys)
 
         ' The whole file is read into memory, and Base64 grows it by a third, so a 3 MB image
         ' becomes 4 MB of text.
-        oKeys = New KeyValuePair(Of String, String)("image", Convert.ToBase64String(File.ReadAllBytes(sImageToVerify)))
+        oKeys = New KeyValuePair(Of String, String)("image", Convert.ToBase64String(File.ReadAllBytes(filePath)))
         lstKeys.Add(oKeys)
 
         'Instantiate HttpClient; it, the content and the response are disposed on return
         client = New HttpClient()
         Using client
-            client.BaseAddress = New Uri(sServerURL)
+            client.BaseAddress = New Uri(url)
 
             client.DefaultRequestHeaders.Accept.Add(New MediaTypeWithQualityHeaderValue("application/json"))
 
@@ -72,11 +66,11 @@ Public Class FileUploader
             Using content As New StringContent(jsonString, Encoding.UTF8, "application/json")
 
                 'Make API call and grab response
-                Using response As HttpResponseMessage = client.PostAsync(sServerURL, content).Result
+                Using response As HttpResponseMessage = client.PostAsync(url, content).Result
 
                     'Check for good response
                     If (Not response.IsSuccessStatusCode) Then
-                        Return "Image " + sImageToVerify + " cannot be read. Reason: " + response.ReasonPhrase
+                        Return "Image " + filePath + " cannot be read. Reason: " + response.ReasonPhrase
                     End If
 
                     'Read response and return result
